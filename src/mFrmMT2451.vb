@@ -281,6 +281,8 @@ Public Class mFrmMT2451
     ''' form only hosts it.
     ''' </summary>
     Private Sub FrmMT2451_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+        ' Mono raises Shown even after Load closed the form (message 90), when FormClosed has set the global to Nothing.
+        If gFrmプリント範囲 Is Nothing Then Exit Sub
         With gFrmプリント範囲
             AddHandler .Frmプリント範囲_ShownGo, AddressOf gFrmプリント範囲_ShownGo
             AddHandler .Frmプリント範囲_Disp_New_Go, AddressOf gFrmプリント範囲_Disp_New_Go
@@ -318,7 +320,7 @@ Public Class mFrmMT2451
 
             .CntHP.mcntHP_Init()
             .CntHP.mcntHP_NAME(0) = gHeaderTitle
-            .CntHP.mcntHP_NAME(1) = gstrName
+            .CntHP.mcntHP_NAME(1) = gstrIni名称
             .CntHP.mcntHP_NAME(2) = gstrVER
 
             .CntHP.mcntHP_NAME(3) = "店舗番号:"
@@ -2096,6 +2098,7 @@ Public Class mFrmMT2451
     '　戻値　　：なし
     '*********************************************************************************
     Private Sub sub表示実行()
+        gFrm抽出表示 = New FrmMT2451_抽出表示
         With gFrm抽出表示
             .ShowDialog()
         End With

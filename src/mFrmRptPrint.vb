@@ -1,0 +1,3 @@
+Public Class mFrmRptPrint
+    Inherits Form
+End Class

@@ -1,0 +1,4 @@
+Namespace ActiveReports
+    Public Class ActiveReport
+    End Class
+End Namespace
