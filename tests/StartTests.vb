@@ -8,8 +8,8 @@ Public Class StartTests
     <Fact>
     Public Sub Start_ShowsRangeScreenWithDefaults_AndWritesTheDefinition()
         Dim strSeen As New List(Of String)
-        Dim ui As New Ui()
-        ui.OnForm(Of Frmプリント範囲)(
+        Dim run As New Ui()
+        run.OnForm(Of Frmプリント範囲)(
             Sub(frm)
                 strSeen.Add(frm.CntHP.mcntHP_NAME(0) & "/" & frm.CntHP.mcntHP_NAME(1) & "/" & frm.CntHP.mcntHP_NAME(8))
                 strSeen.Add(frm.txt店舗From.Text & "-" & frm.txt店舗To.Text & "/" & frm.txt商品To.Text)
@@ -24,18 +24,18 @@ Public Class StartTests
 
     <Fact>
     Public Sub BrokenDefinition_GivesMessage90_AndCloses()
-        Dim ui As New Ui()
+        Dim run As New Ui()
         File.WriteAllText(DefinitionFile, "<XmlData><Xml店舗>Dummy,店舗</Xml店舗></XmlData>")
-        ui.Answer().Run()
-        Assert.Contains("画面定義ファイルが壊れています。", ui.Messages(0))
+        run.Answer().Run()
+        Assert.Contains("画面定義ファイルが壊れています。", run.Messages(0))
         Assert.Null(Ui.Top(Of Frmプリント範囲))
     End Sub
 
     <Fact>
     Public Sub ShiftF1_ChangesTheStaff_AndF1_WritesItBack()
         Dim strStaff As String = ""
-        Dim ui As New Ui()
-        ui.OnForm(Of Frmプリント範囲)(Sub(frm) Ui.Key(frm, 13)) _
+        Dim run As New Ui()
+        run.OnForm(Of Frmプリント範囲)(Sub(frm) Ui.Key(frm, 13)) _
           .OnForm(Of Form)(Sub(frm)
                                    Ui.Controls(Of TextBox)(frm).First.Text = "2"
                                    Ui.Controls(Of Button)(frm).First(Function(b) b.Text = "OK").PerformClick()
@@ -51,8 +51,8 @@ Public Class StartTests
     <Fact>
     Public Sub F3_PutsTheInitialValuesBack()
         Dim strSeen As String = ""
-        Dim ui As New Ui()
-        ui.OnForm(Of Frmプリント範囲)(
+        Dim run As New Ui()
+        run.OnForm(Of Frmプリント範囲)(
             Sub(frm)
                 frm.txt部門From.Text = "20"
                 frm.chk2_1.Checked = True
