@@ -93,8 +93,13 @@ Public Class Ui
 
     ''' <summary>Presses key n (1 to 24) of the form's key panel, as a click on its button.</summary>
     Public Shared Sub Key(ByVal frm As Form, ByVal intKey As Integer)
-        Controls(Of cntFkeyPanel.cntFkeyPanel)(frm).First.Controls.OfType(Of Button).ElementAt(intKey - 1).PerformClick()
+        Panel(frm).Controls.OfType(Of Button).ElementAt(intKey - 1).PerformClick()
     End Sub
+
+    ''' <summary>The form's key panel, whose message line is mcntFPstrMsg.</summary>
+    Public Shared Function Panel(ByVal frm As Form) As cntFkeyPanel.cntFkeyPanel
+        Return Controls(Of cntFkeyPanel.cntFkeyPanel)(frm).First
+    End Function
 
     ''' <summary>Starts the program and runs the steps; fails when one waits more than 30 seconds.</summary>
     Public Sub Run()
