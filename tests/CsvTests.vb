@@ -30,7 +30,7 @@ Public Class CsvTests
            .OnForm(Of MT2451.FrmMT2451_抽出表示)(Sub(frm)
                                                   strPanel.Add(Ui.Panel(frm).mcntFPstrMsg)
                                                   Ui.Key(frm, 8)
-                                              End Sub) _
+                                              End Sub, Function(frm) Ui.Panel(frm).mcntFPstrMsg <> "ＣＳＶ書き出し中です。") _
            .OnForm(Of Form)(Sub(frm)
                                 strStartDir = Ui.Controls(Of ComboBox)(frm).First(Function(c) c.GetType.Name = "DirComboBox").Text
                                 Ui.Controls(Of Button)(frm).First(Function(b) b.Text = "Cancel").PerformClick()
@@ -64,7 +64,7 @@ Public Class CsvTests
            .OnForm(Of MT2451.FrmMT2451_抽出表示)(Sub(frm)
                                                   strPanel = Ui.Panel(frm).mcntFPstrMsg
                                                   Ui.Key(frm, 1)
-                                              End Sub) _
+                                              End Sub, Function(frm) Ui.Panel(frm).mcntFPstrMsg <> "ＣＳＶ書き出し中です。") _
            .OnForm(Of Frmプリント範囲)(Sub(frm) Ui.Key(frm, 1)).Run()
         Assert.Equal("フォルダが存在しません。", strPanel)
         Assert.False(Directory.Exists(strDir))

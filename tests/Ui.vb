@@ -60,9 +60,10 @@ Public Class Ui
         objDB.mcnnMate.Close()
     End Function
 
-    ''' <summary>Waits for an open form of type T, then acts on it.</summary>
-    Public Function OnForm(Of T As Form)(ByVal act As Action(Of T)) As Ui
-        mSteps.Add(New UiStep With {.Ready = Function() Top(Of T)() IsNot Nothing, .Act = Sub() act(Top(Of T)())})
+    ''' <summary>Waits until a form of type T is on top (and blnUntil holds for it), then acts on it.</summary>
+    Public Function OnForm(Of T As Form)(ByVal act As Action(Of T), Optional ByVal blnUntil As Func(Of T, Boolean) = Nothing) As Ui
+        mSteps.Add(New UiStep With {.Ready = Function() Top(Of T)() IsNot Nothing AndAlso (blnUntil Is Nothing OrElse blnUntil(Top(Of T)())),
+                                    .Act = Sub() act(Top(Of T)())})
         Return Me
     End Function
 
@@ -82,9 +83,9 @@ Public Class Ui
         Return Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
     End Function
 
-    ''' <summary>The last open, visible form of type T.</summary>
+    ''' <summary>The top form, the last open and visible one, when it is of type T.</summary>
     Public Shared Function Top(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T).LastOrDefault(Function(f) f.Visible)
+        Return TryCast(Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible), T)
     End Function
 
     Public Shared Function Controls(Of T As Control)(ByVal ctl As Control) As IEnumerable(Of T)
