@@ -1,9 +1,9 @@
-''' <summary>J9 Shift+F5 opens the settings screen; J6 its 在庫再計算 2 asks before the list.</summary>
+''' <summary>J9 Shift+F5 opens the settings screen; J6 its 在庫再計算 2 asks before the list, and No lists the stored stock.</summary>
 Public Class SettingsTests
 
     <Fact>
     Public Sub ShiftF5_Saves在庫再計算_AndTheNextF12AsksFirst()
-        Dim blnList As Boolean
+        Dim strGrid As List(Of String) = Nothing
         Dim run As New Ui()
         run.OnForm(Of Frmプリント範囲)(Sub(frm) Ui.Key(frm, 17)) _
            .OnForm(Of MT2451.FrmMT2451_設定)(Sub(frm)
@@ -17,13 +17,13 @@ Public Class SettingsTests
                                       End Sub) _
            .Answer("No") _
            .OnForm(Of MT2451.FrmMT2451_抽出表示)(Sub(frm)
-                                                  blnList = True
+                                                  strGrid = ListTests.Grid(frm)
                                                   Ui.Key(frm, 1)
                                               End Sub) _
            .OnForm(Of Frmプリント範囲)(Sub(frm) Ui.Key(frm, 1)).Run()
         Assert.Equal(2D, CDec(Ui.Query("SELECT VALUE1 FROM SNAME WHERE KAISYA = 1 AND MAIN = 999 AND SUB = 80").Rows(0)(0)))
         Assert.Contains("商品在庫を再計算しますか", run.Messages(0))
-        Assert.True(blnList)
+        Assert.Equal("4901000000011,501,さくら製菓,チョコレート,10,25,12,5,8", strGrid(1))
     End Sub
 
     <Fact>
