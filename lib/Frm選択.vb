@@ -16,13 +16,11 @@ Namespace cls共通処理
         Public Structure udtBUMON_SET
             Public blnBSEL As Boolean
             Public intCd As Integer
-            Public strNM As String
         End Structure
 
         Public Structure udtSEL
             Public blnSEL As Boolean
             Public intCd As Integer
-            Public strNM As String
         End Structure
 
         Public mintTenpo_Max, mintBumon_Max, mintSiire_Max, mintmaker_Max, mintKisetu_Max As Integer
@@ -77,10 +75,10 @@ Namespace cls共通処理
                 If blnSEL Then strNames.Add(strNM)
                 Select Case mintKind
                     Case 1 : mudtTENPO_SET(intI) = New udtTENPO_SET With {.blnTSEL = blnSEL, .intCd = intCd, .strTNM = strNM}
-                    Case 2 : mudtBUMON_SET(intI) = New udtBUMON_SET With {.blnBSEL = blnSEL, .intCd = intCd, .strNM = strNM}
-                    Case 3 : mudtSiire_SET(intI) = New udtSEL With {.blnSEL = blnSEL, .intCd = intCd, .strNM = strNM}
-                    Case 4 : mudtmaker_SET(intI) = New udtSEL With {.blnSEL = blnSEL, .intCd = intCd, .strNM = strNM}
-                    Case 5 : mudtKISETU_SET(intI) = New udtSEL With {.blnSEL = blnSEL, .intCd = intCd, .strNM = strNM}
+                    Case 2 : mudtBUMON_SET(intI) = New udtBUMON_SET With {.blnBSEL = blnSEL, .intCd = intCd}
+                    Case 3 : mudtSiire_SET(intI) = New udtSEL With {.blnSEL = blnSEL, .intCd = intCd}
+                    Case 4 : mudtmaker_SET(intI) = New udtSEL With {.blnSEL = blnSEL, .intCd = intCd}
+                    Case 5 : mudtKISETU_SET(intI) = New udtSEL With {.blnSEL = blnSEL, .intCd = intCd}
                 End Select
             Next
             mstr選択名称 = String.Join(",", strNames)

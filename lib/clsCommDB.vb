@@ -112,21 +112,20 @@ Namespace clsCommDB
         ''' <summary>Runs a query with its parameters given as name, value pairs.</summary>
         Public Function pfcSelect(ByVal strSQL As String, ByVal ParamArray objPara() As Object) As DataTable
             Dim dtb As New DataTable
-            Dim cmd As New OracleCommand(strSQL, mcnnMate)
-            For intI As Integer = 0 To objPara.Length - 2 Step 2
-                cmd.Parameters.AddWithValue(objPara(intI), objPara(intI + 1))
-            Next
-            Call New OracleDataAdapter(cmd).Fill(dtb)
+            Call New OracleDataAdapter(fncCommand(strSQL, objPara)).Fill(dtb)
             Return dtb
         End Function
 
         ''' <summary>Runs an update with its parameters given as name, value pairs; the count of rows.</summary>
         Public Function pfcExecute(ByVal strSQL As String, ByVal ParamArray objPara() As Object) As Integer
-            Dim cmd As New OracleCommand(strSQL, mcnnMate)
+            Return fncCommand(strSQL, objPara).ExecuteNonQuery()
+        End Function
+
+        Private Function fncCommand(ByVal strSQL As String, ByVal objPara() As Object) As OracleCommand
+            fncCommand = New OracleCommand(strSQL, mcnnMate)
             For intI As Integer = 0 To objPara.Length - 2 Step 2
-                cmd.Parameters.AddWithValue(objPara(intI), objPara(intI + 1))
+                fncCommand.Parameters.AddWithValue(objPara(intI), objPara(intI + 1))
             Next
-            Return cmd.ExecuteNonQuery()
         End Function
 
         ''' <summary>

@@ -184,7 +184,6 @@ Namespace cls共通処理
         Public Structure udtSNAME
             Public mintKAISYA, mintMAIN As Integer
             Public mlngSUB As Long
-            Public mstrNAME As String
             Public mdecVALUE1 As Decimal
         End Structure
 
@@ -195,10 +194,9 @@ Namespace cls共通処理
         ''' <summary>Reads the row of mudtSNAME(0)'s keys; False when it is absent.</summary>
         Public Function fncその他名_get() As Boolean
             With mudtSNAME(0)
-                Dim dtb As DataTable = mobjcommDB.pfcSelect("SELECT NAME, VALUE1 FROM SNAME WHERE KAISYA = :KAISYA AND MAIN = :MAIN AND SUB = :SUB",
+                Dim dtb As DataTable = mobjcommDB.pfcSelect("SELECT VALUE1 FROM SNAME WHERE KAISYA = :KAISYA AND MAIN = :MAIN AND SUB = :SUB",
                                                             "KAISYA", .mintKAISYA, "MAIN", .mintMAIN, "SUB", .mlngSUB)
                 If dtb.Rows.Count = 0 Then Return False
-                .mstrNAME = dtb.Rows(0)("NAME").ToString.TrimEnd
                 .mdecVALUE1 = dtb.Rows(0)("VALUE1")
             End With
             Return True

@@ -67,10 +67,6 @@ Namespace System.Data.OracleClient
         Public Function ExecuteNonQuery() As Integer
             Return mcmd.ExecuteNonQuery()
         End Function
-
-        Public Function ExecuteScalar() As Object
-            Return mcmd.ExecuteScalar()
-        End Function
     End Class
 
     Public Class OracleParameterCollection
