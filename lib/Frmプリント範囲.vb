@@ -138,7 +138,7 @@ Namespace cls共通処理
                 Dim blnSide As Boolean = If(intSide = 0, blnShow, blnTo)
                 Dim txtBox As New NnsTextBox.NnsTextBox With {.Location = New Point(intX, intY), .Size = New Size(intWidth, 20),
                     .NnsMaxByte = udtData.mintNnsMaxByte, .Visible = blnSide, .ReadOnly = blnFree,
-                    .TabIndex = udtData.mintIndex * 2 + intSide, .TabStop = udtData.mintTabStop <> 0 OrElse udtData.mintFlag <> 0}
+                    .TabIndex = udtData.mintIndex * 2 + intSide, .TabStop = udtData.mintTabStop <> 0}
                 If intSlot <> 16 AndAlso udtData.mintNoteFlag <> 2 AndAlso Not blnFree Then
                     txtBox.NnsCharMode = NnsTextBox.NnsTextBox.CHAR_MODE.数字
                     txtBox.NnsMaxValue = CDec(10 ^ Math.Min(udtData.mintNnsMaxByte, 18)) - 1

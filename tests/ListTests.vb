@@ -92,7 +92,7 @@ Public Class ListTests
           .OnForm(Of Frmプリント範囲)(Sub(frm)
                                          strLabel = frm.lbl店舗NmFrom.Text
                                          Ui.Key(frm, 12)
-                                     End Sub) _
+                                     End Sub, Function(frm) frm.lbl店舗NmFrom.Text <> "") _
           .OnForm(Of MT2451.FrmMT2451_抽出表示)(Sub(frm)
                                                  strGrid = Grid(frm)
                                                  Ui.Key(frm, 1)

@@ -43,7 +43,7 @@ Public Class StartTests
           .OnForm(Of Frmプリント範囲)(Sub(frm)
                                          strStaff = frm.CntHP.mcntHP_NAME(8)
                                          Ui.Key(frm, 1)
-                                     End Sub).Run()
+                                     End Sub, Function(frm) frm.CntHP.mcntHP_NAME(8) <> "00001").Run()
         Assert.Equal("00002", strStaff)
         Assert.Contains("<Xml担当者>00002</Xml担当者>", File.ReadAllText(Path.Combine(Ui.Bin, "INI", "初期設定.xml"), Text.Encoding.GetEncoding("Shift_JIS")))
     End Sub
