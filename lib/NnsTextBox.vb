@@ -50,12 +50,12 @@ Namespace NnsTextBox
             Return NnsErrValue
         End Function
 
-        ''' <summary>A typed character that would pass NnsMaxByte is refused with NnsMsg.</summary>
+        ''' <summary>A typed character that would pass NnsMaxByte is refused with NnsMsg (a beep when it has none).</summary>
         Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
             Dim strNew As String = Me.Text.Remove(Me.SelectionStart, Me.SelectionLength).Insert(Me.SelectionStart, e.KeyChar)
             If Not Char.IsControl(e.KeyChar) AndAlso NnsMaxByte > 0 AndAlso mSJIS.GetByteCount(strNew) > NnsMaxByte Then
                 e.Handled = True
-                MsgBox(NnsMsg)
+                If NnsMsg <> "" Then MsgBox(NnsMsg) Else Beep()
             End If
             MyBase.OnKeyPress(e)
         End Sub

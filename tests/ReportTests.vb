@@ -58,7 +58,7 @@ Public Class ReportTests
         Dim run As New Ui()
         ListSteps(run).OnForm(Of MT2451.FrmMT2451_抽出表示)(Sub(frm)
                                                              Ui.Key(frm, 6)
-                                                             strPanel = Ui.Panel(frm).mcntFPstrMsg
+                                                             strPanel = Ui.Controls(Of Label)(Ui.Panel(frm)).First.Text
                                                              Ui.Key(frm, 1)
                                                          End Sub) _
             .OnForm(Of Frmプリント範囲)(Sub(frm) Ui.Key(frm, 1)).Run()
