@@ -45,6 +45,7 @@ Namespace cls共通処理
         Private Shared ReadOnly mobjSource As New Dictionary(Of Integer, Object()) From {
             {1, {"IDOTZ", 3, 8}}, {7, {"SITZM", 1, 6}}, {8, {"SITZM", 2, 6}}, {9, {"IDOTZ", 1, 8}}, {10, {"IDOTZ", 2, 8}}, {11, {"URTZM", 0, 4}}}
 
+        Private WithEvents mtmr集計 As New Timer With {.Interval = 1}
         Private ReadOnly mlblMsg As New Label With {.Text = "集計中", .Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter}
 
         Public Sub New()
@@ -66,11 +67,18 @@ Namespace cls共通処理
             mintTENPO_Free_MAX = 0 : mintBUMON_Free_MAX = 0 : mintSIIRE_Free_MAX = 0 : mintMAKER_Free_MAX = 0 : mintKISETU_Free_MAX = 0
         End Sub
 
+        ''' <summary>
+        ''' The query runs from a timer once the screen is shown, and DialogResult ends ShowDialog: under
+        ''' Mono a Close while the screen is being shown is at times ignored, and ShowDialog never returns.
+        ''' </summary>
         Private Sub Frm集計明細_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
-            If Not Me.Visible Then Return
-            Me.Refresh()
+            If Me.Visible Then mtmr集計.Start()
+        End Sub
+
+        Private Sub mtmr集計_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmr集計.Tick
+            mtmr集計.Stop()
             sub集計実行()
-            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+            Me.DialogResult = DialogResult.OK
         End Sub
 
         ''' <summary>Builds the query from the parameters and runs it into gudtOutTable_1.</summary>
