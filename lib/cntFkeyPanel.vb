@@ -69,12 +69,6 @@ Namespace cntFkeyPanel
             End Select
         End Sub
 
-        ''' <summary>Redraws the panel with the message set last, as the screens expect after setting mcntFPstrMsg.</summary>
-        Public Overrides Sub Refresh()
-            mlblMsg.Text = mcntFPstrMsg
-            MyBase.Refresh()
-        End Sub
-
         ''' <summary>Raises cntFkey_Down(n) when key n is enabled, as a click on its button does.</summary>
         Public Sub cntFkey_Down_Chk(ByVal intKey As Integer)
             If fncKey_On(intKey) Then RaiseEvent cntFkey_Down(intKey)

@@ -479,6 +479,7 @@ Public Class FrmMT2451_抽出表示
                 ' F6 and 3 for F7.
                 gintPrintType = 1
                 frmReport.ShowDialog()
+                frmReport.Dispose()
                 frmReport = Nothing
 
             Case 6   'F6即印字
@@ -497,6 +498,7 @@ Public Class FrmMT2451_抽出表示
 
                 gintPrintType = 2
                 frmReport.ShowDialog()
+                frmReport.Dispose()
                 frmReport = Nothing
                 '----------------------------------
                 '印字発行メッセージ表示。
@@ -506,6 +508,7 @@ Public Class FrmMT2451_抽出表示
                         Me.CntFP1.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
+                Me.CntFP1.cntsubFP_Disp(5)
                 Me.CntFP1.Refresh()
 
             Case 7   'F7 PDF出力
@@ -528,6 +531,7 @@ Public Class FrmMT2451_抽出表示
                 If ret = 0 Then
                     gintPrintType = 3
                     frmReport.ShowDialog()
+                    frmReport.Dispose()
                     frmReport = Nothing
                     '----------------------------------
                     'メッセージクリア
@@ -552,6 +556,7 @@ Public Class FrmMT2451_抽出表示
                 Me.CntFP1.Refresh()
 
         End Select
+        If frmReport IsNot Nothing Then frmReport.Dispose()
         e = 0
 
     End Sub

@@ -1547,6 +1547,7 @@ Public Class mFrmMT2451
                     ''更新画面は表示するだけ
 
                     Call objFrm.ShowDialog
+                    objFrm.Dispose()
                     objFrm = Nothing
                     .CntFP.cntsubFP_Disp(1)
 
@@ -1565,6 +1566,7 @@ Public Class mFrmMT2451
                     End If
             End Select
         End With
+        objRptPrint.Dispose()
         e = Nothing
     End Sub
 
@@ -2101,6 +2103,7 @@ Public Class mFrmMT2451
         gFrm抽出表示 = New FrmMT2451_抽出表示
         With gFrm抽出表示
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
