@@ -570,9 +570,7 @@ Public Class FrmMT2451_抽出表示
     '備考          
     '******************************************************************************
     Private Function fnc実行条件チェック() As Boolean
-        Dim msgrtn As Integer           'MsgBoxの戻り値
         Dim rtn As Boolean = True       '実行可否フラグ
-        Dim res As Integer = 0
 
         Return rtn
     End Function
@@ -682,7 +680,6 @@ Public Class FrmMT2451_抽出表示
         ''ＣＳＶ出力メイン処理
         Call gobjCommDB.pfcCSV_Write_Main()
 
-        Dim mstrRtnFileName As String = gobjCommDB.mstrCSV_Write_File_Name
         Dim mintRtnCSV As Integer = gobjCommDB.mintCSV_Write_Status
         Select Case mintRtnCSV
             Case 0           '正常終了
@@ -827,7 +824,6 @@ Public Class FrmMT2451_抽出表示
         Dim k As Integer
         Dim rowCnt As Integer = gdtbMain.Rows.Count
         Dim stRow As DataRow
-        Dim mstrSQL As String
         Dim mstrData As String
 
         With gFrmプリント範囲
@@ -944,7 +940,6 @@ RtnErr:
 
         ''ＣＳＶ出力メイン処理
         Call gobjCommDB.pfcCSV_Write_Main()
-        Dim mstrRtnFileName As String = gobjCommDB.mstrCSV_Write_File_Name
         mintRtn = gobjCommDB.mintCSV_Write_Status
 
         ' Status messages from this function go to the print range form's panel, not to CntFP1 on

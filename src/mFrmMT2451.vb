@@ -700,97 +700,93 @@ Public Class mFrmMT2451
     '*********************************************************************************
     Private Sub subチェックボックス定義変換処理(ByVal strData() As String, ByVal intI As Integer)
 
-        Dim c As Integer
-        c = intI
         ' Fields are converted from string implicitly. Non-numeric text throws, and that exception
         ' is caught only when the XML file was read, not when the defaults were just written.
-        gudtチェックボックス項目Data(c).mintFlag = strData(1)
-        gudtチェックボックス項目Data(c).mstrGbxNm = strData(2)
-        gudtチェックボックス項目Data(c).mintLocationX = strData(3)
-        gudtチェックボックス項目Data(c).mintLocationY = strData(4)
-        gudtチェックボックス項目Data(c).mintSizeWidth = strData(5)
-        gudtチェックボックス項目Data(c).mintSizeHeight = strData(6)
+        gudtチェックボックス項目Data(intI).mintFlag = strData(1)
+        gudtチェックボックス項目Data(intI).mstrGbxNm = strData(2)
+        gudtチェックボックス項目Data(intI).mintLocationX = strData(3)
+        gudtチェックボックス項目Data(intI).mintLocationY = strData(4)
+        gudtチェックボックス項目Data(intI).mintSizeWidth = strData(5)
+        gudtチェックボックス項目Data(intI).mintSizeHeight = strData(6)
         ' "1" converts to True and "0" to False.
-        gudtチェックボックス項目Data(c).mblnchkNm1Flag = strData(7)
-        gudtチェックボックス項目Data(c).mintchkNm1_X = strData(8)
-        gudtチェックボックス項目Data(c).mintchkNm1_Y = strData(9)
-        gudtチェックボックス項目Data(c).mstrchkNm1 = strData(10).Trim
-        gudtチェックボックス項目Data(c).mblnchkNm2Flag = strData(11)
-        gudtチェックボックス項目Data(c).mintchkNm2_X = strData(12)
-        gudtチェックボックス項目Data(c).mintchkNm2_Y = strData(13)
-        gudtチェックボックス項目Data(c).mstrchkNm2 = strData(14).Trim
-        gudtチェックボックス項目Data(c).mblnchkNm3Flag = strData(15)
-        gudtチェックボックス項目Data(c).mintchkNm3_X = strData(16)
-        gudtチェックボックス項目Data(c).mintchkNm3_Y = strData(17)
-        gudtチェックボックス項目Data(c).mstrchkNm3 = strData(18).Trim
+        gudtチェックボックス項目Data(intI).mblnchkNm1Flag = strData(7)
+        gudtチェックボックス項目Data(intI).mintchkNm1_X = strData(8)
+        gudtチェックボックス項目Data(intI).mintchkNm1_Y = strData(9)
+        gudtチェックボックス項目Data(intI).mstrchkNm1 = strData(10).Trim
+        gudtチェックボックス項目Data(intI).mblnchkNm2Flag = strData(11)
+        gudtチェックボックス項目Data(intI).mintchkNm2_X = strData(12)
+        gudtチェックボックス項目Data(intI).mintchkNm2_Y = strData(13)
+        gudtチェックボックス項目Data(intI).mstrchkNm2 = strData(14).Trim
+        gudtチェックボックス項目Data(intI).mblnchkNm3Flag = strData(15)
+        gudtチェックボックス項目Data(intI).mintchkNm3_X = strData(16)
+        gudtチェックボックス項目Data(intI).mintchkNm3_Y = strData(17)
+        gudtチェックボックス項目Data(intI).mstrchkNm3 = strData(18).Trim
 
-        gudtチェックボックス項目Data(c).mblnchkNm4Flag = strData(19)
-        gudtチェックボックス項目Data(c).mintchkNm4_X = strData(20)
-        gudtチェックボックス項目Data(c).mintchkNm4_Y = strData(21)
-        gudtチェックボックス項目Data(c).mstrchkNm4 = strData(22).Trim
-        gudtチェックボックス項目Data(c).mblnchkNm5Flag = strData(23)
-        gudtチェックボックス項目Data(c).mintchkNm5_X = strData(24)
-        gudtチェックボックス項目Data(c).mintchkNm5_Y = strData(25)
-        gudtチェックボックス項目Data(c).mstrchkNm5 = strData(26).Trim
+        gudtチェックボックス項目Data(intI).mblnchkNm4Flag = strData(19)
+        gudtチェックボックス項目Data(intI).mintchkNm4_X = strData(20)
+        gudtチェックボックス項目Data(intI).mintchkNm4_Y = strData(21)
+        gudtチェックボックス項目Data(intI).mstrchkNm4 = strData(22).Trim
+        gudtチェックボックス項目Data(intI).mblnchkNm5Flag = strData(23)
+        gudtチェックボックス項目Data(intI).mintchkNm5_X = strData(24)
+        gudtチェックボックス項目Data(intI).mintchkNm5_Y = strData(25)
+        gudtチェックボックス項目Data(intI).mstrchkNm5 = strData(26).Trim
 
-        gudtチェックボックス項目Data(c).mblnchkNm6Flag = strData(27)
-        gudtチェックボックス項目Data(c).mintchkNm6_X = strData(28)
-        gudtチェックボックス項目Data(c).mintchkNm6_Y = strData(29)
-        gudtチェックボックス項目Data(c).mstrchkNm6 = strData(30).Trim
-        gudtチェックボックス項目Data(c).mblnchkNm7Flag = strData(31)
-        gudtチェックボックス項目Data(c).mintchkNm7_X = strData(32)
-        gudtチェックボックス項目Data(c).mintchkNm7_Y = strData(33)
-        gudtチェックボックス項目Data(c).mstrchkNm7 = strData(34).Trim
-        gudtチェックボックス項目Data(c).mblnchkNm8Flag = strData(35)
-        gudtチェックボックス項目Data(c).mintchkNm8_X = strData(36)
-        gudtチェックボックス項目Data(c).mintchkNm8_Y = strData(37)
-        gudtチェックボックス項目Data(c).mstrchkNm8 = strData(38).Trim
+        gudtチェックボックス項目Data(intI).mblnchkNm6Flag = strData(27)
+        gudtチェックボックス項目Data(intI).mintchkNm6_X = strData(28)
+        gudtチェックボックス項目Data(intI).mintchkNm6_Y = strData(29)
+        gudtチェックボックス項目Data(intI).mstrchkNm6 = strData(30).Trim
+        gudtチェックボックス項目Data(intI).mblnchkNm7Flag = strData(31)
+        gudtチェックボックス項目Data(intI).mintchkNm7_X = strData(32)
+        gudtチェックボックス項目Data(intI).mintchkNm7_Y = strData(33)
+        gudtチェックボックス項目Data(intI).mstrchkNm7 = strData(34).Trim
+        gudtチェックボックス項目Data(intI).mblnchkNm8Flag = strData(35)
+        gudtチェックボックス項目Data(intI).mintchkNm8_X = strData(36)
+        gudtチェックボックス項目Data(intI).mintchkNm8_Y = strData(37)
+        gudtチェックボックス項目Data(intI).mstrchkNm8 = strData(38).Trim
 
     End Sub
     Private Sub subラジオボックス定義変換処理(ByVal strData() As String, ByVal intI As Integer)
 
-        Dim c As Integer
-        c = intI
-        gudtラジオボックス項目Data(c).mintFlag = strData(1)
-        gudtラジオボックス項目Data(c).mstrGbxNm = strData(2)
-        gudtラジオボックス項目Data(c).mintLocationX = strData(3)
-        gudtラジオボックス項目Data(c).mintLocationY = strData(4)
-        gudtラジオボックス項目Data(c).mintSizeWidth = strData(5)
-        gudtラジオボックス項目Data(c).mintSizeHeight = strData(6)
-        gudtラジオボックス項目Data(c).mblnchkNm1Flag = strData(7)
-        gudtラジオボックス項目Data(c).mintchkNm1_X = strData(8)
-        gudtラジオボックス項目Data(c).mintchkNm1_Y = strData(9)
-        gudtラジオボックス項目Data(c).mstrchkNm1 = strData(10).Trim
-        gudtラジオボックス項目Data(c).mblnchkNm2Flag = strData(11)
-        gudtラジオボックス項目Data(c).mintchkNm2_X = strData(12)
-        gudtラジオボックス項目Data(c).mintchkNm2_Y = strData(13)
-        gudtラジオボックス項目Data(c).mstrchkNm2 = strData(14).Trim
-        gudtラジオボックス項目Data(c).mblnchkNm3Flag = strData(15)
-        gudtラジオボックス項目Data(c).mintchkNm3_X = strData(16)
-        gudtラジオボックス項目Data(c).mintchkNm3_Y = strData(17)
-        gudtラジオボックス項目Data(c).mstrchkNm3 = strData(18).Trim
+        gudtラジオボックス項目Data(intI).mintFlag = strData(1)
+        gudtラジオボックス項目Data(intI).mstrGbxNm = strData(2)
+        gudtラジオボックス項目Data(intI).mintLocationX = strData(3)
+        gudtラジオボックス項目Data(intI).mintLocationY = strData(4)
+        gudtラジオボックス項目Data(intI).mintSizeWidth = strData(5)
+        gudtラジオボックス項目Data(intI).mintSizeHeight = strData(6)
+        gudtラジオボックス項目Data(intI).mblnchkNm1Flag = strData(7)
+        gudtラジオボックス項目Data(intI).mintchkNm1_X = strData(8)
+        gudtラジオボックス項目Data(intI).mintchkNm1_Y = strData(9)
+        gudtラジオボックス項目Data(intI).mstrchkNm1 = strData(10).Trim
+        gudtラジオボックス項目Data(intI).mblnchkNm2Flag = strData(11)
+        gudtラジオボックス項目Data(intI).mintchkNm2_X = strData(12)
+        gudtラジオボックス項目Data(intI).mintchkNm2_Y = strData(13)
+        gudtラジオボックス項目Data(intI).mstrchkNm2 = strData(14).Trim
+        gudtラジオボックス項目Data(intI).mblnchkNm3Flag = strData(15)
+        gudtラジオボックス項目Data(intI).mintchkNm3_X = strData(16)
+        gudtラジオボックス項目Data(intI).mintchkNm3_Y = strData(17)
+        gudtラジオボックス項目Data(intI).mstrchkNm3 = strData(18).Trim
 
-        gudtラジオボックス項目Data(c).mblnchkNm4Flag = strData(19)
-        gudtラジオボックス項目Data(c).mintchkNm4_X = strData(20)
-        gudtラジオボックス項目Data(c).mintchkNm4_Y = strData(21)
-        gudtラジオボックス項目Data(c).mstrchkNm4 = strData(22).Trim
-        gudtラジオボックス項目Data(c).mblnchkNm5Flag = strData(23)
-        gudtラジオボックス項目Data(c).mintchkNm5_X = strData(24)
-        gudtラジオボックス項目Data(c).mintchkNm5_Y = strData(25)
-        gudtラジオボックス項目Data(c).mstrchkNm5 = strData(26).Trim
+        gudtラジオボックス項目Data(intI).mblnchkNm4Flag = strData(19)
+        gudtラジオボックス項目Data(intI).mintchkNm4_X = strData(20)
+        gudtラジオボックス項目Data(intI).mintchkNm4_Y = strData(21)
+        gudtラジオボックス項目Data(intI).mstrchkNm4 = strData(22).Trim
+        gudtラジオボックス項目Data(intI).mblnchkNm5Flag = strData(23)
+        gudtラジオボックス項目Data(intI).mintchkNm5_X = strData(24)
+        gudtラジオボックス項目Data(intI).mintchkNm5_Y = strData(25)
+        gudtラジオボックス項目Data(intI).mstrchkNm5 = strData(26).Trim
 
-        gudtラジオボックス項目Data(c).mblnchkNm6Flag = strData(27)
-        gudtラジオボックス項目Data(c).mintchkNm6_X = strData(28)
-        gudtラジオボックス項目Data(c).mintchkNm6_Y = strData(29)
-        gudtラジオボックス項目Data(c).mstrchkNm6 = strData(30).Trim
-        gudtラジオボックス項目Data(c).mblnchkNm7Flag = strData(31)
-        gudtラジオボックス項目Data(c).mintchkNm7_X = strData(32)
-        gudtラジオボックス項目Data(c).mintchkNm7_Y = strData(33)
-        gudtラジオボックス項目Data(c).mstrchkNm7 = strData(34).Trim
-        gudtラジオボックス項目Data(c).mblnchkNm8Flag = strData(35)
-        gudtラジオボックス項目Data(c).mintchkNm8_X = strData(36)
-        gudtラジオボックス項目Data(c).mintchkNm8_Y = strData(37)
-        gudtラジオボックス項目Data(c).mstrchkNm8 = strData(38).Trim
+        gudtラジオボックス項目Data(intI).mblnchkNm6Flag = strData(27)
+        gudtラジオボックス項目Data(intI).mintchkNm6_X = strData(28)
+        gudtラジオボックス項目Data(intI).mintchkNm6_Y = strData(29)
+        gudtラジオボックス項目Data(intI).mstrchkNm6 = strData(30).Trim
+        gudtラジオボックス項目Data(intI).mblnchkNm7Flag = strData(31)
+        gudtラジオボックス項目Data(intI).mintchkNm7_X = strData(32)
+        gudtラジオボックス項目Data(intI).mintchkNm7_Y = strData(33)
+        gudtラジオボックス項目Data(intI).mstrchkNm7 = strData(34).Trim
+        gudtラジオボックス項目Data(intI).mblnchkNm8Flag = strData(35)
+        gudtラジオボックス項目Data(intI).mintchkNm8_X = strData(36)
+        gudtラジオボックス項目Data(intI).mintchkNm8_Y = strData(37)
+        gudtラジオボックス項目Data(intI).mstrchkNm8 = strData(38).Trim
 
     End Sub
     '*********************************************************************************
@@ -801,39 +797,37 @@ Public Class mFrmMT2451
     '*********************************************************************************
     Private Sub sub各項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
         '＊＊     諸事情によりCSVファイルから定義数を取得出来ない為、暗黙取得
-        Dim c As Integer
-        c = intI
-        gudt項目Data(c).mstrName = strData(1)
-        gudt項目Data(c).mintFlag = strData(2)
-        gudt項目Data(c).mintKey = strData(3)
-        gudt項目Data(c).mintPosX = strData(4)
-        gudt項目Data(c).mintPosY = strData(5)
-        gudt項目Data(c).mintIndex = strData(6)
-        gudt項目Data(c).mintTabStop = strData(7)
-        gudt項目Data(c).mintHome = strData(8)
-        gudt項目Data(c).mintOrder = strData(9)
-        gudt項目Data(c).mintNoteFlag = strData(10)
-        gudt項目Data(c).mstrNoteContents = strData(11)
+        gudt項目Data(intI).mstrName = strData(1)
+        gudt項目Data(intI).mintFlag = strData(2)
+        gudt項目Data(intI).mintKey = strData(3)
+        gudt項目Data(intI).mintPosX = strData(4)
+        gudt項目Data(intI).mintPosY = strData(5)
+        gudt項目Data(intI).mintIndex = strData(6)
+        gudt項目Data(intI).mintTabStop = strData(7)
+        gudt項目Data(intI).mintHome = strData(8)
+        gudt項目Data(intI).mintOrder = strData(9)
+        gudt項目Data(intI).mintNoteFlag = strData(10)
+        gudt項目Data(intI).mstrNoteContents = strData(11)
         ' ToTxtFlag is honoured only for Flag 1. For any other Flag it is forced to 0, so later
         ' code uses the From value alone.
-        If gudt項目Data(c).mintFlag = 1 Then
-            gudt項目Data(c).mintToTxtFlag = strData(12)
+        If gudt項目Data(intI).mintFlag = 1 Then
+            gudt項目Data(intI).mintToTxtFlag = strData(12)
         Else
-            gudt項目Data(c).mintToTxtFlag = 0
+            gudt項目Data(intI).mintToTxtFlag = 0
         End If
         ' Slot 16 (品番) keeps its limits as strings. Every other slot converts fields 13 and 14 to
         ' Long, where a value like "zzzzzzzzzzzzzzz" would throw.
         If intI = 16 Then
-            gudt項目Data(c).mstrInitFrom = strData(13)
-            gudt項目Data(c).mstrInitTo = strData(14).Trim
+            gudt項目Data(intI).mstrInitFrom = strData(13)
+            gudt項目Data(intI).mstrInitTo = strData(14).Trim
         Else
-            gudt項目Data(c).mlngInitFrom = strData(13)
-            gudt項目Data(c).mlngInitTo = strData(14)
+            gudt項目Data(intI).mlngInitFrom = strData(13)
+            gudt項目Data(intI).mlngInitTo = strData(14)
         End If
-        gudt項目Data(c).mintNnsMaxByte = strData(15)
-        gudt項目Data(c).mintCopyFlag = strData(16)
-        gudt項目Data(c).mstrMemo1 = strData(17)
-        gudt項目Data(c).mstrMemo2 = strData(18)
+        gudt項目Data(intI).mintNnsMaxByte = strData(15)
+        gudt項目Data(intI).mintCopyFlag = strData(16)
+        gudt項目Data(intI).mstrMemo1 = strData(17)
+        gudt項目Data(intI).mstrMemo2 = strData(18)
     End Sub
 
     '*********************************************************************************
@@ -870,38 +864,36 @@ Public Class mFrmMT2451
     '*********************************************************************************
     Private Sub sub帳票ヘッダー項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
 
-        Dim c As Integer
-        c = intI
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm1 = strData(1)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm2 = strData(2)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm3 = strData(3)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm4 = strData(4)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm5 = strData(5)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm6 = strData(6)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm7 = strData(7)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm8 = strData(8)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm9 = strData(9)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm10 = strData(10)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm11 = strData(11)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm12 = strData(12)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm13 = strData(13)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm14 = strData(14)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm15 = strData(15)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm16 = strData(16)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm17 = strData(17)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm18 = strData(18)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm19 = strData(19)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm20 = strData(20)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm21 = strData(21)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm22 = strData(22)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm23 = strData(23)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm24 = strData(24)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm25 = strData(25)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm26 = strData(26)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm27 = strData(27)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm28 = strData(28)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm29 = strData(29)
-        gudt帳票ヘッダー項目Data(c).mstrHeaderNm30 = strData(30)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm1 = strData(1)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm2 = strData(2)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm3 = strData(3)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm4 = strData(4)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm5 = strData(5)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm6 = strData(6)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm7 = strData(7)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm8 = strData(8)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm9 = strData(9)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm10 = strData(10)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm11 = strData(11)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm12 = strData(12)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm13 = strData(13)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm14 = strData(14)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm15 = strData(15)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm16 = strData(16)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm17 = strData(17)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm18 = strData(18)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm19 = strData(19)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm20 = strData(20)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm21 = strData(21)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm22 = strData(22)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm23 = strData(23)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm24 = strData(24)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm25 = strData(25)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm26 = strData(26)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm27 = strData(27)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm28 = strData(28)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm29 = strData(29)
+        gudt帳票ヘッダー項目Data(intI).mstrHeaderNm30 = strData(30)
     End Sub
 
     '***************************************************************************************
@@ -1034,7 +1026,7 @@ Public Class mFrmMT2451
         Dim intI As Integer
         Dim intCount As Integer
         With gFrm集計明細
-            intCount = CType(.gudtOutTable_1.Rows.Count, Integer)
+            intCount = .gudtOutTable_1.Rows.Count
             For intI = 0 To intCount - 1
                 Call subZaikoData_Syori(.gudtOutTable_1.Rows(intI))
             Next
@@ -1155,10 +1147,10 @@ Public Class mFrmMT2451
         Dim strKEY(1) As Object               '検索用文字型キーエリアの設定
 
         With gFrm集計明細
-            intCount = CType(.gudtOutTable_1.Rows.Count, Integer)
+            intCount = .gudtOutTable_1.Rows.Count
             For intI = 0 To intCount - 1
-                intTenpo = CType(.gudtOutTable_1.Rows(intI)("GTENPO"), Integer)
-                lngShohn = CType(.gudtOutTable_1.Rows(intI)("GSYOHN"), Long)
+                intTenpo = .gudtOutTable_1.Rows(intI)("GTENPO")
+                lngShohn = .gudtOutTable_1.Rows(intI)("GSYOHN")
 
                 ' Key情報の設定（全翻用在庫一覧表）
                 dROW_H = gdtbSyohn_Z.NewRow
@@ -1327,17 +1319,14 @@ Public Class mFrmMT2451
     ''' </summary>
     Private Sub subdtbData_To_dtbMain_Syori(ByVal intType As Integer)
         Dim intI As Integer
-        Dim dROW As DataRow
         Dim intCount As Integer
         '               　元配列
         '   ┌────────────────┬───────┐
         '   │   商品        │商品小計    .│
         '   └────────────────┴───────┘
         '       配列追加
-        intCount = CType(gdtbSyohn_H.Rows.Count, Integer)
+        intCount = gdtbSyohn_H.Rows.Count
         For intI = 0 To intCount - 1
-            dROW = gdtbSyohn_H.Rows(intI)
-
             subRowData_Syori(gdtbSyohn_H.Rows(intI))
 
         Next
@@ -1723,14 +1712,6 @@ Public Class mFrmMT2451
     End Function
 
     Private Sub sub集計明細_共通項目作成()
-        Dim intI As Integer
-        Dim lngFrom As Long
-        Dim lngTo As Long
-        Dim lngWK As Long
-        Dim lngDate As Long
-        Dim strWK As String
-        Dim strWK1 As String
-        Dim strWK2 As String
 
         With gFrm集計明細
 
@@ -2130,8 +2111,6 @@ Public Class mFrmMT2451
     ''' </summary>
     Private Function Fncデータ取得実行() As Boolean
         ' ●商品別に調査
-        Dim drow As DataRow
-        Dim strMsg As String
         Dim strSort As String = " "
         Dim Bln取得 As Boolean = True
 
