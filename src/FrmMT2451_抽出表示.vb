@@ -524,9 +524,9 @@ Public Class FrmMT2451_抽出表示
                 Me.CntFP1.Refresh()
 
                 'PDF 即印刷処理
-                ret = subPDFFile_Out()
+                ret = fncPDFFile_Out()
                 ' The PDF report runs only when the file dialog returned status 0. Otherwise
-                ' subPDFFile_Out has already posted its message on the print range form's panel,
+                ' fncPDFFile_Out has already posted its message on the print range form's panel,
                 ' and this panel's message is cleared.
                 If ret = 0 Then
                     gintPrintType = 3
@@ -634,7 +634,7 @@ Public Class FrmMT2451_抽出表示
 
 #Region " ■■■■■■■■■■　検索実行処理処理　■■■■■■■■■■ "
 
-    Private Sub txtCLASS_E_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCLASS_T.TextChanged
+    Private Sub txtCLASS_T_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCLASS_T.TextChanged
 
 
     End Sub
@@ -920,14 +920,14 @@ RtnErr:
 #Region " ■■■■■■■■■■　２　PDF印字処理　■■■■■■■■■■ "
 
     '******************************************************************************
-    'ルーチン名    subPDFFile_Out()
+    'ルーチン名    fncPDFFile_Out()
     '機能          PDFファイル出力処理
     '入力          なし
     '出力          なし
     '機能説明
     '備考          
     '******************************************************************************
-    Private Function subPDFFile_Out() As Integer
+    Private Function fncPDFFile_Out() As Integer
         Dim mintRtn As Integer
         ''CSV出力フォーム初期設定
         gobjCommDB.mstrCSV_Write_Title = Replace(Replace(gHeaderTitle, "　", ""), " ", "") & "ＰＤＦ書出し"
